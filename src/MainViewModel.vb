@@ -1,0 +1,5 @@
+Public Class MainViewModel
+
+    Public Property Value As Double?
+
+End Class
