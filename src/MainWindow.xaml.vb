@@ -13,14 +13,13 @@ Partial Public Class MainWindow
         Debug.Print($"TextBox: {innerTextBox?.Text}, UpDown: {UpDown.Value}")
 
         ' Without a Value binding nothing is pushed, and the button only logs.
-        Dim bexp = UpDown.GetBindingExpression(RadRangeBase.ValueProperty)
-        bexp?.UpdateSource()
+        UpDown.GetBindingExpression(RadRangeBase.ValueProperty)?.UpdateSource()
 
         Debug.Print($"TextBox: {innerTextBox?.Text}, UpDown: {UpDown.Value}")
 
     End Sub
 
-    Private Sub Window_PreviewMouseDown(sender As Object, e As Input.MouseButtonEventArgs)
+    Private Sub Window_PreviewMouseDown(sender As Object, e As MouseButtonEventArgs)
         Dim focusedTextBox As TextBox = TryCast(Keyboard.FocusedElement, TextBox)
         If focusedTextBox Is Nothing Then Exit Sub
         ' Only a press outside the focused box commits its text; clicks inside it leave editing
@@ -37,8 +36,7 @@ Partial Public Class MainWindow
                 If numericUpDown Is Nothing Then Exit Sub
 
                 Debug.Print($"TextBox: {focusedTextBox.Text}, UpDown: {numericUpDown.Value}")
-                Dim bexp2 = numericUpDown.GetBindingExpression(RadRangeBase.ValueProperty)
-                bexp2?.UpdateSource()
+                numericUpDown.GetBindingExpression(RadRangeBase.ValueProperty)?.UpdateSource()
                 Debug.Print($"TextBox: {focusedTextBox.Text}, UpDown: {numericUpDown.Value}")
 
             End If
